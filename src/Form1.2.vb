@@ -221,7 +221,7 @@ Partial Public Class Form1
 
         '------------- Word --------------
         Select Case cmbWordSQL.Text
-            Case "1-2字"
+            Case "1-2字部"
                 wordSQL = " Word <= 2 "
             Case "3字部"
                 wordSQL = " Word = 3 "
@@ -352,7 +352,6 @@ Partial Public Class Form1
     ''' </summary>
     Private Sub Form1_Closing(sender As Object, e As CancelEventArgs) Handles Me.Closing
         dbClose()
-        Application.Exit()
     End Sub
 
     Public Sub getNewData(id As Integer)
@@ -456,7 +455,7 @@ Partial Public Class Form1
         txtSongDB.Text = ".\"
     End Sub
 
-    Private Sub INIEdit(sender As Object, e As EventArgs) Handles chkMixMode.CheckedChanged, chkFixSinger.CheckedChanged, chkTopMost.CheckedChanged, cmbPlayScreen.SelectedIndexChanged, cmbMainScreen.SelectedIndexChanged, cmbMixRatio.TextChanged, cmbDriveList.SelectedIndexChanged, cmbRecordType.TextChanged, chkRecordRestart.CheckedChanged, txtRecordPath.TextChanged, cmbZoomMode.SelectedIndexChanged, txtZoomRatio.TextChanged, txtZoomAdjValue.TextChanged, cmbSoundVolume.TextChanged, cmbVideoRander.SelectedIndexChanged, cmbLogo.SelectedIndexChanged, chkDeInterlace.CheckedChanged, chkRemoter.CheckedChanged, chkWebService.CheckedChanged, cmbDigits.TextChanged
+    Private Sub INIEdit(sender As Object, e As EventArgs) Handles chkMixMode.CheckedChanged, chkFixSinger.CheckedChanged, chkTopMost.CheckedChanged, cmbPlayScreen.SelectedIndexChanged, cmbMainScreen.SelectedIndexChanged, cmbMixRatio.TextChanged, cmbDriveList.SelectedIndexChanged, cmbRecordType.TextChanged, chkRecordRestart.CheckedChanged, txtRecordPath.TextChanged, cmbZoomMode.SelectedIndexChanged, txtZoomRatio.TextChanged, txtZoomAdjValue.TextChanged, cmbSoundVolume.TextChanged, cmbVideoRander.SelectedIndexChanged, cmbLogo.SelectedIndexChanged, chkDeInterlace.CheckedChanged, chkRemoter.CheckedChanged, chkWebService.CheckedChanged, cmbDigits.TextChanged, txtPort.TextChanged, cmbSongDisplayTime.TextChanged
 
         If Not isINIFilling Then
             isINIEdit = True

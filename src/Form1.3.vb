@@ -312,7 +312,7 @@ Partial Public Class Form1
                                              End Select
                                          ElseIf part = "歌手" Then
                                              singerList = value
-                                         ElseIf part = "歌名" Then
+                                         ElseIf part = "曲名" Then
                                              title = value
                                          End If
                                      End Sub

@@ -184,10 +184,9 @@ Partial Public Class Form1
                             cmd.Parameters.AddWithValue("@singerList", tSingerList)
                             cmd.Parameters.AddWithValue("@word", .Word)
                             cmd.Parameters.AddWithValue("@type", getTypeID(.Lang))
-                            ' Batch inserts take the channel from cmbDefaultChannel, not from each
-                            ' song's Channel field. The stored value is the 1-based combo index,
-                            ' and it defaults to 1 when nothing is selected.
-                            cmd.Parameters.AddWithValue("@channel", If(cmbDefaultChannel.SelectedIndex >= 0, cmbDefaultChannel.SelectedIndex + 1, 1))
+                            ' Each song keeps its own 1-based channel, set by the drop and by
+                            ' 更新回加歌區.
+                            cmd.Parameters.AddWithValue("@channel", .Channel)
 
                             cmd.Parameters.AddWithValue("@filename", .filename)
                             cmd.Parameters.AddWithValue("@path", .dir)
