@@ -285,8 +285,8 @@ Partial Public Class Form1
         End If
         reader = command.ExecuteReader
         Dim counter As Integer = 0
-        ' CInt throws if cmbTop holds non-numeric text.
-        Dim max As Integer = CInt(cmbTop.Text)
+        ' Val reads non-numeric text in cmbTop as 0, so no row is shown.
+        Dim max As Integer = Val(cmbTop.Text)
 
         ' And does not short-circuit, so Read still runs on the pass where the limit is reached.
         ' That extra row is simply not shown. A cmbTop value of -1 means no limit.
@@ -377,7 +377,7 @@ Partial Public Class Form1
             ' Channel is one-based and the combo index is zero-based.
             cmbChannel.SelectedIndex = .Channel - 1
             cmbChannel.Text = cmbChannel.Items(cmbChannel.SelectedIndex)
-            If InStr("youtube|bilibili|facebook|url", txtPath.Text.ToLower) = 0 Then
+            If Not System.Text.RegularExpressions.Regex.IsMatch(txtPath.Text.ToLower, "youtube|bilibili|facebook|url") Then
                 If Not File.Exists(txtPath.Text.TrimEnd("\") & "\" & txtFilename.Text) Then
                     labCheckFile.ForeColor = Color.Red
                     labCheckFile.Text = "歌曲檔案不存在，請確認是否正確。"

@@ -25,28 +25,27 @@ Partial Public Class Form1
             txtSingerList.Text = r.Item("SingerList").ToString.Replace("、", "&")
             txtWord.Text = r.Item("Word").ToString
             ' Sex is stored as the 0-based cmbSex index, while TypeID and Channel are 1-based,
-            ' hence the minus one below. Out-of-range values leave the combo as it was. All three
-            ' must be numeric for CInt.
-            Dim sex As Integer = CInt(r.Item("Sex").ToString)
+            ' hence the minus one below. Out-of-range values leave the combo as it was. Val reads
+            ' an empty or non-numeric value as 0.
+            Dim sex As Integer = Val(r.Item("Sex").ToString)
             If sex >= 0 AndAlso sex < cmbSex.Items.Count Then
                 cmbSex.SelectedIndex = sex
                 cmbSex.Text = cmbSex.Items(sex).ToString
             End If
-            Dim tp As Integer = CInt(r.Item("TypeID").ToString) - 1
+            Dim tp As Integer = Val(r.Item("TypeID").ToString) - 1
             If tp >= 0 AndAlso tp < cmbType.Items.Count Then
                 cmbType.SelectedIndex = tp
                 cmbType.Text = cmbType.Items(tp).ToString
             End If
-            Dim ch As Integer = CInt(r.Item("Channel").ToString) - 1
+            Dim ch As Integer = Val(r.Item("Channel").ToString) - 1
             If ch >= 0 AndAlso ch < cmbChannel.Items.Count Then
                 cmbChannel.SelectedIndex = ch
                 cmbChannel.Text = cmbChannel.Items(ch).ToString
             End If
             txtFilename.Text = r.Item("Filename").ToString
             txtPath.Text = r.Item("Path").ToString
-            ' The path is searched for inside this list, so it counts as a cloud song only when
-            ' the whole lowercased path occurs in the list, for example a path of "youtube".
-            If InStr("youtube|bilibili|facebook|url", txtPath.Text.ToLower) = 0 Then
+            ' A path that contains one of these words counts as a cloud song.
+            If Not System.Text.RegularExpressions.Regex.IsMatch(txtPath.Text.ToLower, "youtube|bilibili|facebook|url") Then
                 ' Trailing backslashes are trimmed so exactly one separates folder and filename.
                 If Not File.Exists(txtPath.Text.TrimEnd("\"c) & "\" & txtFilename.Text) Then
                     labCheckFile.ForeColor = Color.Red
@@ -217,8 +216,8 @@ Partial Public Class Form1
         Dim filenames() As String = e.Data.GetData(DataFormats.FileDrop)
         Dim cnt As Integer = 0
         Dim errCnt As Integer = 0
-        ' Slots 1 to 2000 hold the accepted paths. Slot 0 is unused, and cnt is the last filled
-        ' slot.
+        ' Slots from 1 hold the accepted paths, and st grows past 2000 when needed. Slot 0 is
+        ' unused, and cnt is the last filled slot.
         Dim st(2000) As String
         Dim sexName() As String = {"女", "男", "團"}
         ' ================= 第一段：掃描檔案與資料夾 =================
@@ -228,10 +227,11 @@ Partial Public Class Form1
                 Dim filesInside() As String = IO.Directory.GetFiles(fileOrFolder, "*.*", SearchOption.AllDirectories)
                 For Each fileInside As String In filesInside
                     Dim ext As String = IO.Path.GetExtension(fileInside).ToLower()
-                    ' The extension must occur in this list.
-                    If InStr(".mp4|.mpg|.mpeg|.mkv|.avi|.mov", ext) > 0 Then
+                    ' The extension must be one of this list's entries.
+                    If InStr("|.mp4|.mpg|.mpeg|.mkv|.avi|.mov|", "|" & ext & "|") > 0 Then
                         If System.IO.File.Exists(fileInside) Then
                             cnt += 1
+                            If cnt > UBound(st) Then ReDim Preserve st(cnt)
                             st(cnt) = fileInside
                         Else
                             errCnt += 1
@@ -244,7 +244,7 @@ Partial Public Class Form1
             Else
                 ' 單一檔案：只檢查副檔名
                 Dim ext As String = IO.Path.GetExtension(fileOrFolder).ToLower()
-                If InStr(".mp4|.mpg|.mpeg|.mkv|.avi|.mov", ext) = 0 Then
+                If InStr("|.mp4|.mpg|.mpeg|.mkv|.avi|.mov|", "|" & ext & "|") = 0 Then
                     ' 不是影片檔
                     errCnt += 1
                 ElseIf Not System.IO.File.Exists(fileOrFolder) Then
@@ -252,6 +252,7 @@ Partial Public Class Form1
                     errCnt += 1
                 Else
                     cnt += 1
+                    If cnt > UBound(st) Then ReDim Preserve st(cnt)
                     st(cnt) = fileOrFolder
                 End If
             End If
@@ -270,6 +271,7 @@ Partial Public Class Form1
             End If
             readerLast.Close()
             Dim tempCnt As Integer = cnt
+            If tempCnt > UBound(addSong) Then ReDim Preserve addSong(tempCnt)
             ' From here on, cnt counts parsed songs and is their addSong slot.
             cnt = 0
 

@@ -29,7 +29,7 @@ Partial Public Class Form1
     Dim nowMode As Integer = ADDNEW
     ''' <summary>
     ''' VB array bounds are the last index, so this holds 2001 slots (0 through 2000), each starting
-    ''' as the default SongData.
+    ''' as the default SongData. A larger drop grows it.
     ''' </summary>
     Dim addSong(2000) As SongData
     Dim newCount As Integer = 0

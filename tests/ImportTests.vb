@@ -40,6 +40,9 @@ Public Class ImportTests
         Assert.Equal("辨識結果：成功 2 首歌曲，失敗 1 首歌曲。", f.labStatus.Text)
         Assert.Equal("加歌區：2 首歌曲", f.labShow.Text)
         Assert.True(f.btnAddtoDB.Enabled)
+
+        Drop(f.dragArea, True, Enumerable.Range(1, 2001).Select(Function(i) $"國語_周杰倫_歌{i}.mp4").ToArray())
+        Assert.Equal("辨識結果：成功 2001 首歌曲，失敗 0 首歌曲。", f.labStatus.Text)
     End Sub
 
     <Fact>
