@@ -1,6 +1,5 @@
 Imports System.ComponentModel
 Imports System.IO
-Imports System.Runtime.CompilerServices
 Imports Microsoft.Data.Sqlite
 
 Partial Public Class Form1

@@ -1,10 +1,3 @@
-Imports System.ComponentModel
-Imports System.Net.Sockets
-Imports System.Windows.Forms.ListView
-Imports System.Xml.Schema
-Imports JetKTVConfig.Form1
-Imports Microsoft.Data.Sqlite
-
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
