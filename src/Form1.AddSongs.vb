@@ -285,7 +285,7 @@ Partial Public Class Form1
                 Exit Sub
             End If
         End If
-        If nowMode = 1 Then
+        If nowMode = NEWSONG Then
             If MsgBox("是否要放棄匯入新歌?", vbYesNo, "確認放棄") = vbYes Then
                 labStatus.Text = "已放棄匯入，進入新增模式。"
             Else
@@ -293,9 +293,9 @@ Partial Public Class Form1
             End If
         End If
         isEdit = False
-        initInterface(2)
+        initInterface(ADDNEW)
         clearEditArea()
-        setEditMode(2)
+        setEditMode(ADDNEW)
         nowInAddMode = False
         setBtnAddtoDB(False)
     End Sub

@@ -65,23 +65,23 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Mode 0 edits a library song, mode 1 edits an entry in the import list, and mode 2 adds a new
+    ''' EDIT edits a library song, NEWSONG edits an entry in the import list, and ADDNEW adds a new
     ''' song. Any other value changes only nowMode.
     ''' </summary>
     Public Sub setEditMode(Mode As Integer)
-        If Mode = 0 Then
+        If Mode = EDIT Then
             grpEditor.Text = "歌曲資訊編輯"
             grpEditor.BackColor = Color.FromArgb(255, 234, 212)
             dbView.BackColor = Color.FromArgb(255, 234, 212)
             btnSave.Text = "更新歌庫資訊"
             btnDelete.Text = "刪除歌曲"
-        ElseIf Mode = 1 Then
+        ElseIf Mode = NEWSONG Then
             grpEditor.Text = "匯入歌曲編輯"
             grpEditor.BackColor = Color.FromArgb(222, 255, 222)
             dbView.BackColor = Color.FromArgb(222, 255, 222)
             btnSave.Text = "更新回加歌區"
             btnDelete.Text = "從加歌區刪除"
-        ElseIf Mode = 2 Then
+        ElseIf Mode = ADDNEW Then
             grpEditor.Text = "新增歌曲"
             grpEditor.BackColor = Color.FromArgb(192, 220, 255)
             dbView.BackColor = Color.FromArgb(222, 222, 222)
@@ -93,7 +93,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Public Sub initInterface(Optional Mode As Integer = 0)
+    Public Sub initInterface(Optional Mode As Integer = EDIT)
         setBtnAddtoDB(False)
         setBtnSave(False)
         setBtnDelete(False)
@@ -173,7 +173,7 @@ Partial Public Class Form1
         cmbTypeSQL.SelectedIndex = 0
 
         getIniData()
-        initInterface(2)
+        initInterface(ADDNEW)
     End Sub
 
     Private Sub btnSongDBFolder_Click(sender As Object, e As EventArgs) Handles btnSongDBFolder.Click
@@ -360,7 +360,7 @@ Partial Public Class Form1
         With addSong(id)
             Dim SexArr() As String = {"女性", "男性", "團體"}
 
-            setEditMode(1)
+            setEditMode(NEWSONG)
             labNewID.Text = id.ToString
             txtID.Text = "待編"
             txtTitle.Text = .Title

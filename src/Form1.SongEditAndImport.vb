@@ -16,8 +16,8 @@ Partial Public Class Form1
         Dim cmd As New SqliteCommand(sqlC, conn)
         cmd.Parameters.AddWithValue("@id", If(id, ""))
         Dim r As SqliteDataReader = cmd.ExecuteReader
-        ' Edit mode is set to 0 before the read, so it changes even when no row has this ID.
-        setEditMode(0)
+        ' Edit mode is set to EDIT before the read, so it changes even when no row has this ID.
+        setEditMode(EDIT)
         If r.Read Then
             isFilling = True
             txtID.Text = r.Item("ID").ToString
@@ -195,9 +195,9 @@ Partial Public Class Form1
     End Sub
 
     Private Sub btnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click
-        If nowMode = 1 Then
+        If nowMode = NEWSONG Then
             storeBack()
-        ElseIf nowMode = 0 Then
+        ElseIf nowMode = EDIT Then
             saveData()
         Else
             addNewSong()
@@ -260,7 +260,7 @@ Partial Public Class Form1
 
 
         If cnt > 0 Then
-            initInterface(1)
+            initInterface(NEWSONG)
             ' IDs are ordered numerically, so "100" sorts above "99".
             Dim getLast As String = "SELECT ID FROM qty_SongNew ORDER BY CAST(ID AS INTEGER) DESC LIMIT 1"
             Dim cmdLast As New SqliteCommand(getLast, conn)
@@ -428,7 +428,7 @@ Partial Public Class Form1
             nowInAddMode = True
             setBtnAddtoDB(True)
             clearEditArea()
-            setEditMode(1)
+            setEditMode(NEWSONG)
         End If
     End Sub
 
