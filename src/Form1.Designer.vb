@@ -78,7 +78,7 @@ Partial Class Form1
         Label37 = New Label()
         tabSongEdit = New TabPage()
         Panel1 = New Panel()
-        btnNewSong = New Button()
+        btnShowSongs = New Button()
         cmbTypeSQL = New ComboBox()
         cmbSexSQL = New ComboBox()
         txtSearch = New TextBox()
@@ -907,7 +907,7 @@ Partial Class Form1
         ' Panel1
         ' 
         Panel1.BorderStyle = BorderStyle.FixedSingle
-        Panel1.Controls.Add(btnNewSong)
+        Panel1.Controls.Add(btnShowSongs)
         Panel1.Controls.Add(cmbTypeSQL)
         Panel1.Controls.Add(cmbSexSQL)
         Panel1.Controls.Add(txtSearch)
@@ -917,14 +917,14 @@ Partial Class Form1
         Panel1.Size = New Size(458, 42)
         Panel1.TabIndex = 19
         ' 
-        ' btnNewSong
+        ' btnShowSongs
         ' 
-        btnNewSong.Location = New Point(365, 3)
-        btnNewSong.Name = "btnNewSong"
-        btnNewSong.Size = New Size(87, 36)
-        btnNewSong.TabIndex = 1
-        btnNewSong.Text = "顯示歌曲"
-        btnNewSong.UseVisualStyleBackColor = True
+        btnShowSongs.Location = New Point(365, 3)
+        btnShowSongs.Name = "btnShowSongs"
+        btnShowSongs.Size = New Size(87, 36)
+        btnShowSongs.TabIndex = 1
+        btnShowSongs.Text = "顯示歌曲"
+        btnShowSongs.UseVisualStyleBackColor = True
         ' 
         ' cmbTypeSQL
         ' 

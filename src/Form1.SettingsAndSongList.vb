@@ -182,10 +182,10 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles btnNewSong.Click
+    Private Sub btnShowSongs_Click(sender As Object, e As EventArgs) Handles btnShowSongs.Click
         clearEditArea()
         initInterface()
-        Dim cmd As String
+        Dim sql As String
         Dim sexSql As String = ""
         Dim wordSQL As String = ""
         Dim typeSql As String = ""
@@ -274,11 +274,11 @@ Partial Public Class Form1
         End If
 
         ' Newest first, so a row limit keeps the most recently added songs.
-        cmd = $"SELECT * FROM qty_SongNew {whereString} order by CreateDate Desc"
+        sql = $"SELECT * FROM qty_SongNew {whereString} order by CreateDate Desc"
 
         Dim reader As SqliteDataReader
 
-        Dim command As New SqliteCommand(cmd, conn)
+        Dim command As New SqliteCommand(sql, conn)
         If txtSearch.Text.Trim <> "" Then
             command.Parameters.AddWithValue("@search", txtSearch.Text.Trim)
         End If

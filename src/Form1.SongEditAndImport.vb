@@ -172,14 +172,14 @@ Partial Public Class Form1
         temp.Sex = If(cmbSex.SelectedIndex >= 0, cmbSex.SelectedIndex, 0)
         temp.Channel = If(cmbChannel.SelectedIndex >= 0, cmbChannel.SelectedIndex + 1, 1)
 
-        Dim e As New ListViewItem(temp.ID)
-        e.SubItems.Add(temp.Lang)
-        e.SubItems.Add(temp.Word.ToString)
+        Dim item As New ListViewItem(temp.ID)
+        item.SubItems.Add(temp.Lang)
+        item.SubItems.Add(temp.Word.ToString)
         ' Sex indexes sexName, so cmbSex must offer at most three entries.
-        e.SubItems.Add(sexName(temp.Sex))
-        e.SubItems.Add(temp.SingerList)
-        e.SubItems.Add(temp.Title)
-        dbView.Items(nwID - 1) = e
+        item.SubItems.Add(sexName(temp.Sex))
+        item.SubItems.Add(temp.SingerList)
+        item.SubItems.Add(temp.Title)
+        dbView.Items(nwID - 1) = item
         ' Incomplete entries are shown in red and get isOK False.
         If temp.Title = "" Or temp.SingerList = "" Or temp.Word <= 0 Then
             dbView.Items(nwID - 1).ForeColor = Color.Red
@@ -291,7 +291,7 @@ Partial Public Class Form1
                     Dim singerList As String = ""
                     Dim title As String = ""
                     Dim gender As Integer = 0 ' 0:女 1:男 2:團
-                    Dim orgryMatched As Boolean = False
+                    Dim genderMatched As Boolean = False
                     Dim lang As String = ""
 
                     ' part is a field name chosen in cmbB1 to cmbB4. An unknown field name or
@@ -358,7 +358,7 @@ Partial Public Class Form1
                         End If
                     End If
                     '=== 查資料庫是否已存在此歌手，預帶其性別 ===
-                    If Not orgryMatched AndAlso Not String.IsNullOrEmpty(singerList) Then
+                    If Not genderMatched AndAlso Not String.IsNullOrEmpty(singerList) Then
                         Dim singerChk As String = singerList.Replace("&", "、")
                         If InStr(singerChk, "、") > 0 Then singerChk = Mid(singerChk, 1, InStr(singerChk, "、") - 1)
                         singerChk = singerChk.Trim
@@ -499,11 +499,11 @@ Partial Public Class Form1
 
         Dim textLen As Integer = Title.Length
         For i As Integer = 0 To textLen - 1
-            Dim firstChar As String = Title.Substring(i, 1)
+            Dim ch As String = Title.Substring(i, 1)
             juyinSql = "SELECT Spe_Juyin FROM Tbl_Spell WHERE Spe_CWord = @c"
 
             Using cmdJuyin As New SqliteCommand(juyinSql, juyinConn)
-                cmdJuyin.Parameters.AddWithValue("@c", firstChar)
+                cmdJuyin.Parameters.AddWithValue("@c", ch)
                 Using rJuyin As SqliteDataReader = cmdJuyin.ExecuteReader()
                     If rJuyin.Read Then
                         Dim j As String = rJuyin.Item("Spe_Juyin").ToString

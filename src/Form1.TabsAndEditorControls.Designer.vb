@@ -22,7 +22,7 @@ Partial Class Form1
     Friend WithEvents txtSongDB As TextBox
     Friend WithEvents Label6 As Label
     Friend WithEvents folder As FolderBrowserDialog
-    Friend WithEvents btnNewSong As Button
+    Friend WithEvents btnShowSongs As Button
     Friend WithEvents dbView As ListView
     Friend WithEvents labShow As Label
     Friend WithEvents txtSearch As TextBox

@@ -21,7 +21,7 @@ Public Class SongTabTests
         f.cmbWordSQL.Text = word
         f.txtSearch.Text = search
         f.cmbTop.Text = top
-        f.btnNewSong.PerformClick()
+        f.btnShowSongs.PerformClick()
         Return f.dbView.Items.Cast(Of ListViewItem).Select(Function(r) r.Text).ToArray()
     End Function
 
@@ -34,7 +34,7 @@ Public Class SongTabTests
     <Fact>
     Public Sub ShowSongsListsTheSongsNewestFirst()
         SeedThree()
-        f.btnNewSong.PerformClick()
+        f.btnShowSongs.PerformClick()
         Assert.Equal({"10002|英語|1|女|Adele|Hello", "10003|國語|7|女|鄧麗君|月亮代表我的心", "10001|國語|2|男|周杰倫|晴天"}, Rows())
         Assert.Equal("共顯示 3 首歌曲", f.labShow.Text)
     End Sub
