@@ -437,9 +437,7 @@ Partial Public Class Form1
     Private Sub DataChange(sender As Object, e As EventArgs) Handles cmbSex.SelectedIndexChanged, txtTitle.TextChanged, txtSingerList.TextChanged, txtWord.TextChanged, cmbType.SelectedIndexChanged, cmbChannel.SelectedIndexChanged, txtFilename.TextChanged, txtPath.TextChanged
         If Not isFilling Then
             isEdit = True
-            If isEdit Then
-                setBtnSave(True)
-            End If
+            setBtnSave(True)
         End If
 
     End Sub
@@ -458,9 +456,7 @@ Partial Public Class Form1
 
         If Not isINIFilling Then
             isINIEdit = True
-            If isINIEdit Then
-                btnUpdate.Enabled = True
-            End If
+            btnUpdate.Enabled = True
         End If
     End Sub
 
